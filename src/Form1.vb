@@ -1707,7 +1707,7 @@ LeaveLoop:
             mclfile_Opened = .FileName
             If mclfile_Opened = "" Then Exit Sub
             ' Only the first selected file's extension is checked.
-            If UCase(Strings.Right(mclfile_Opened, 3)) <> "LANVATO" Then
+            If UCase(Strings.Right(mclfile_Opened, 7)) <> "LANVATO" Then
                 mclfile_Opened = ""
                 Exit Sub
             End If
@@ -1740,9 +1740,9 @@ LeaveLoop:
             Dim indx As Integer
             For indx = 0 To UBound(myItems)
                 lanvato_obtained = My.Computer.FileSystem.GetName(myItems(indx))
-                Me.lv2.Items.Add(lanvato_obtained, Strings.Left(lanvato_obtained, Len(lanvato_obtained) - 4), Me.lanvato_Path_In)
+                Me.lv2.Items.Add(lanvato_obtained, Strings.Left(lanvato_obtained, Len(lanvato_obtained) - 8), Me.lanvato_Path_In)
                 Me.lv3.Items.Add(lanvato_obtained, "No Alias", "")
-                lvwDuny1.Items.Add(lanvato_obtained, Strings.Left(lanvato_obtained, Len(lanvato_obtained) - 4), Me.lanvato_Path_In)
+                lvwDuny1.Items.Add(lanvato_obtained, Strings.Left(lanvato_obtained, Len(lanvato_obtained) - 8), Me.lanvato_Path_In)
                 lvwDumy2.Items.Add(lanvato_obtained, "No Alias", "")
             Next
             Me.check_Chk2Enabled()
