@@ -2179,6 +2179,15 @@ LeaveLoop:
 
     End Sub
 
+    ''' <summary>
+    ''' Mono's ListView keeps the index of its hot-tracked row after rows go, and fails on the next
+    ''' mouse move over an empty part of the list; the index is dropped once that row is gone.
+    ''' </summary>
+    Private Sub lv_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lv1.MouseMove, lv2.MouseMove, lv3.MouseMove
+        Dim hotItem As System.Reflection.PropertyInfo = GetType(ListView).GetProperty("HotItemIndex", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If hotItem IsNot Nothing AndAlso hotItem.GetValue(sender, Nothing) >= sender.Items.Count Then hotItem.SetValue(sender, -1, Nothing)
+    End Sub
+
     Private Sub Frm2_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Frm2.Paint
 
     End Sub

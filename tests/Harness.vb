@@ -13,11 +13,12 @@ Friend Module Harness
     Private pending As Timer
 
     ''' <summary>
-    ''' Makes a new folder holding Defs\ with one .mlk per device, each with the standard LIBs, and
+    ''' Makes a new folder mc\ holding Defs\ with one .mlk per device, each with the standard LIBs, and
     ''' points lv.ini at it. Returns the Defs folder.
     ''' </summary>
     Friend Function MakeDefs(ParamArray devices() As String) As String
-        Dim root As String = Path.Combine(Path.GetTempPath(), "fdf" & Guid.NewGuid().ToString("N"))
+        Dim root As String = Path.Combine(AppDir, "mc")
+        If Directory.Exists(root) Then Directory.Delete(root, True)
         Dim defs As String = Path.Combine(root, "Defs")
         Directory.CreateDirectory(defs)
         For Each device As String In devices
@@ -51,6 +52,13 @@ Friend Module Harness
         main.Show()
         Application.DoEvents()
         Return main
+    End Function
+
+    Friend Function OpenForm(Of T As Form)() As T
+        For Each open As Form In Application.OpenForms
+            If TypeOf open Is T Then Return CType(open, T)
+        Next
+        Return Nothing
     End Function
 
     Friend Function Texts(ByVal list As ListView) As String()
