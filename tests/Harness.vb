@@ -78,6 +78,24 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
+    ''' Raises a control's event as the control itself does on a click, mouse up or label edit, for
+    ''' the events that have no public way in.
+    ''' </summary>
+    Friend Sub Raise(ByVal target As Control, ByVal method As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>Ends an edit of a row's label with text, as the list does when the user presses Enter.</summary>
+    Friend Sub EditLabel(ByVal list As ListView, ByVal row As Integer, ByVal text As String)
+        list.Items(row).Focused = True
+        Raise(list, "OnAfterLabelEdit", New LabelEditEventArgs(row, text))
+    End Sub
+
+    Friend Function DatOf(ByVal device As String) As String
+        Return Path.Combine(AppDir, "dat_lanvato", device & ".dat")
+    End Function
+
+    ''' <summary>
     ''' Answers the next modal dialogs in turn, from a timer on this thread, and returns what each
     ''' said: a message box's text, or another dialog's title.
     ''' </summary>
