@@ -1,6 +1,3 @@
-Option Strict Off
-Option Explicit On
-
 Partial Friend Class Frmemptyfiles
     Inherits System.Windows.Forms.Form
 

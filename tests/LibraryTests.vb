@@ -151,6 +151,24 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub AddUserLibAsksANewNameForTheFileAlreadyInUses()
+        MakeDefs("P16F877A")
+        Dim uses As String = Directory.CreateDirectory(Path.Combine(AppDir, "mc", "Uses", "P16")).FullName
+        File.WriteAllText(Path.Combine(uses, "mylib.lanvato"), "old lib")
+        Using main As Form1 = StartForm1()
+            PickUserLib(main)
+            EditLabel(main.lv3, 0, "MYLIB")
+            Check(main.lv2, "mylib")
+            Check(main.lv1, "P16F877A")
+            Dim said As List(Of String) = Answer(TypeIn("mylib_old.lanvato"))
+            main.BtnAdd.PerformClick()
+            Assert.Single(said)
+            Assert.Equal("old lib", File.ReadAllText(Path.Combine(uses, "mylib_old.lanvato")))
+            Assert.Equal("user lib", File.ReadAllText(Path.Combine(uses, "mylib.lanvato")))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AddUserLibRefusesNoAliasAndUnmarksADeviceThatHasTheAlias()
         Dim defs As String = MakeDefs("P16F877A")
         Using main As Form1 = StartForm1()

@@ -29,6 +29,21 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub CopyFileFromToSaysWhyWhenItCannotCopy()
+        MakeDefs("P16F877A")
+        Dim missing As String = Path.Combine(AppDir, "mc", "missing.lanvato")
+        Using main As Form1 = StartForm1()
+            main.mnucopyFromTo.PerformClick()
+            Dim copy As Form3 = OpenForm(Of Form3)()
+            copy.Text1.Text = missing
+            copy.Text2.Text = Path.Combine(AppDir, "mc")
+            Dim said As List(Of String) = Answer(Press("OK"))
+            copy._Command1_0.PerformClick()
+            Assert.StartsWith("The file '" & missing & "' was not copied.", said(0))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RemoveFileDeletesThePickedFileAndSaysWhenItCannot()
         MakeDefs("P16F877A")
         Dim victim As String = Path.Combine(AppDir, "mc", "old.dat")
