@@ -1,17 +1,18 @@
 Public Class StartTests
 
     <Fact>
-    Public Sub StartListsTheDevicesOfTheStoredDefsFolderAndTheAliasesOfTheSelectedOne()
+    Public Sub StartListsTheStoredDefsFolderAndReselectsTheUsedDevice()
         MakeDefs("P16F877A", "P18F452")
+        Dim used As String
         Using main As Form1 = StartForm1()
-            Dim names As New List(Of String)
-            For Each name As String In main.imgcbo1.Items
-                names.Add(name)
-            Next
-            names.Sort()
-            Assert.Equal({"PIC16F877A", "PIC18F452"}, names.ToArray())
+            Assert.Equal({"PIC16F877A", "PIC18F452"}, main.imgcbo1.Items.Cast(Of String)().OrderBy(Function(name) name).ToArray())
             Assert.Equal({"ADC", "LCD", "System"}, Texts(main.lv1))
             Assert.Equal(Color.Red, main.lv1.FindItemWithText("System").ForeColor)
+            main.imgcbo1.SelectedIndex = 1
+            used = main.imgcbo1.SelectedItem
+        End Using
+        Using main As Form1 = StartForm1()
+            Assert.Equal(used, main.imgcbo1.SelectedItem)
         End Using
     End Sub
 
