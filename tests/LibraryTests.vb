@@ -93,6 +93,7 @@ Public Class LibraryTests
         Dim defs As String = MakeDefs("P16F877A")
         Using main As Form1 = StartForm1()
             File.WriteAllText(DatOf("P16F877A"), String.Format(Entry, "A", "UART") & vbCrLf & String.Format(Entry, "B", "UART") & vbCrLf)
+            ' Leaving the tab and coming back reloads the removed entries from the .dat.
             main.tbs1.SelectedIndex = 1
             main.tbs1.SelectedIndex = 0
             Check(main.lv2, "__Lib_A")

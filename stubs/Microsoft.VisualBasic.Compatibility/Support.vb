@@ -27,11 +27,9 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
 
         ''' <summary>
         ''' Formats a date with VB6's codes: d, m, y, h, n and s, where "m" stands for minutes right
-        ''' after an hour or before seconds and for the month elsewhere. Other values go to
-        ''' Strings.Format.
+        ''' after an hour or before seconds and for the month elsewhere.
         ''' </summary>
         Public Function Format(ByVal Expression As Object, Optional ByVal Style As String = "") As String
-            If Not TypeOf Expression Is Date Then Return Strings.Format(Expression, Style)
             Dim netStyle As New System.Text.StringBuilder
             Dim lastCode As Char = " "c
             Dim i As Integer = 0
