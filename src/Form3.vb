@@ -22,19 +22,19 @@ Partial Friend Class Form3
                 dlgUni.InitialDirectory = My.Computer.FileSystem.CurrentDirectory
                 dlgUni.ShowDialog()
                 FName = dlgUni.FileName
+                dlgUni.Dispose()
                 ' An empty name means the user cancelled, so the previous path stays in the box.
                 If Len(FName) = 0 Then Exit Sub
                 Text1.Text = FName
-                dlgUni.Dispose()
             Case 1
                 BrowerDir = New FolderBrowserDialog()
                 BrowerDir.Description = "To Folder"
                 BrowerDir.ShowNewFolderButton = False
                 BrowerDir.ShowDialog()
                 FName = BrowerDir.SelectedPath
+                BrowerDir.Dispose()
                 If Len(FName) = 0 Then Exit Sub
                 Text2.Text = FName
-                BrowerDir.Dispose()
         End Select
 	End Sub
 	
