@@ -455,7 +455,7 @@ Public Class Form1
             rta = rta & Line_Read & vbNewLine
         Loop
         FileClose(1)
-        FileOpen(1, My.Application.Info.DirectoryPath & "\" & "lv.ini", OpenMode.Append)
+        FileOpen(1, My.Application.Info.DirectoryPath & "\" & "lv.ini", OpenMode.Output)
         Seek(1, 1)
         Print(1, rta)
         FileClose(1)

@@ -2,7 +2,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartListsTheStoredDefsFolderAndReselectsTheUsedDevice()
-        MakeDefs("P16F877A", "P18F452")
+        Dim defs As String = MakeDefs("P16F877A", "P18F452")
         Dim used As String
         Using main As Form1 = StartForm1()
             Assert.Equal({"PIC16F877A", "PIC18F452"}, main.imgcbo1.Items.Cast(Of String)().OrderBy(Function(name) name).ToArray())
@@ -11,6 +11,7 @@ Public Class StartTests
             main.imgcbo1.SelectedIndex = 1
             used = main.imgcbo1.SelectedItem
         End Using
+        Assert.Equal({"[mclpath]=" & defs, "[mcufamily]=none", "[used_mcu]=P18F452.mlk"}, File.ReadAllLines(Path.Combine(AppDir, "lv.ini")))
         Using main As Form1 = StartForm1()
             Assert.Equal(used, main.imgcbo1.SelectedItem)
         End Using
