@@ -1871,6 +1871,7 @@ LeaveLoop:
 
             End If
         End If
+        e.CancelEdit = str2
 
     End Sub
 
@@ -1884,18 +1885,18 @@ LeaveLoop:
             Case 0
                 lv3.HotTracking = False
 
-                lv3.FocusedItem.ToolTipText = "Click to Edit  " & lv3.FocusedItem.Text
+                e.Item.ToolTipText = "Click to Edit  " & e.Item.Text
                 lv3.LabelEdit = True
             Case 1
 
                 lv3.HotTracking = False
                 ' remove the pre restore item <-- 
-                lv3.FocusedItem.ToolTipText = "Click to Edit  " & lv3.FocusedItem.Text
+                e.Item.ToolTipText = "Click to Edit  " & e.Item.Text
                 lv3.LabelEdit = True
             Case 2
                 lv3.LabelEdit = False
         End Select
-        lv2.Items(lv3.FocusedItem.Index).EnsureVisible()
+        lv2.Items(e.Item.Index).EnsureVisible()
 
 
     End Sub
