@@ -83,11 +83,16 @@ Friend Module Harness
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
     End Sub
 
-    ''' <summary>Ends an edit of a row's label with text, as the list does when the user presses Enter.</summary>
-    Friend Sub EditLabel(ByVal list As ListView, ByVal row As Integer, ByVal text As String)
+    ''' <summary>
+    ''' Ends an edit of a row's label with text, as the list does when the user presses Enter, and
+    ''' returns the edit's arguments: CancelEdit set means the list keeps the old label.
+    ''' </summary>
+    Friend Function EditLabel(ByVal list As ListView, ByVal row As Integer, ByVal text As String) As LabelEditEventArgs
+        Dim edit As New LabelEditEventArgs(row, text)
         list.Items(row).Focused = True
-        Raise(list, "OnAfterLabelEdit", New LabelEditEventArgs(row, text))
-    End Sub
+        Raise(list, "OnAfterLabelEdit", edit)
+        Return edit
+    End Function
 
     Friend Function DatOf(ByVal device As String) As String
         Return Path.Combine(AppDir, "dat_lanvato", device & ".dat")

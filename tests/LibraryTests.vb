@@ -176,10 +176,7 @@ Public Class LibraryTests
             PickUserLib(main)
             Raise(main.lv3, "OnItemMouseHover", New ListViewItemMouseHoverEventArgs(main.lv3.Items(0)))
             Assert.Equal("Click to Edit  No Alias", main.lv3.Items(0).ToolTipText)
-            main.lv3.Items(0).Focused = True
-            Dim blank As New LabelEditEventArgs(0, "")
-            Raise(main.lv3, "OnAfterLabelEdit", blank)
-            Assert.True(blank.CancelEdit)
+            Assert.True(EditLabel(main.lv3, 0, "").CancelEdit)
             Check(main.lv2, "mylib")
             Check(main.lv1, "P16F877A")
             Dim said As List(Of String) = Answer(Press("OK"))
