@@ -31,7 +31,7 @@ Public Class Form1
     ''' Runs parallel to imgcbo1.Items. Entry i holds the file name or tag behind combo item i, so
     ''' every Clear and Add on the combo must be repeated here, or index lookups fall out of step.
     ''' </summary>
-    Dim tagIndex As New class2
+    Dim tagIndex As New ArrayList
 
     ''' <summary>
     ''' While True, lv1_ItemChecked and Insteled_Libs return at once. ChkRemoveAll_Click sets it
@@ -51,12 +51,6 @@ Public Class Form1
     Dim old_LibName As String
     Dim new_LibName As String
     Dim cuur_User As String
-    ''' <summary>
-    ''' Adds nothing to ArrayList; it only gives tagIndex its type.
-    ''' </summary>
-    Friend Class class2
-        Inherits ArrayList
-    End Class
 
     Public Sub New()
 
