@@ -34,16 +34,16 @@ Public Class Form1
     Dim tagIndex As New ArrayList
 
     ''' <summary>
-    ''' While True, lv1_ItemChecked and Insteled_Libs return at once. ChkRemoveAll_Click sets it
+    ''' While True, lv1_ItemChecked and Installed_Libs return at once. ChkRemoveAll_Click sets it
     ''' around its bulk check so that each row change does not rerun the per-row logic.
     ''' </summary>
     Dim lv1Retained As Boolean = False
     Dim cdlg_title_Open As String
     Dim cdlg_title_save As String
 
-    ' duny lvw's
-    Dim lvwDuny1 As New ListView
-    Dim lvwDumy2 As New ListView
+    ' Off-screen copies of the Add tab's pending lv2 and lv3 rows, kept across tab switches
+    Dim lv2Copy As New ListView
+    Dim lv3Copy As New ListView
 
     ' tool tip
     Dim tooltip As New ToolTip
@@ -134,7 +134,7 @@ Public Class Form1
                     .Refresh()
                     ' Loads lv1 explicitly as well, because the event does not fire when the
                     ' selected index is unchanged.
-                    Insteled_Libs()
+                    Installed_Libs()
                 Else
                     ' With no .mlk files, a single "NONE" entry keeps tagIndex and the combo in
                     ' step. Its tag "none" makes Remove_LibEntry return early.
@@ -329,7 +329,7 @@ Public Class Form1
     ''' Loads lv1 read-only with the aliases of the selected .mlk for the Installed tab. Only a
     ''' folder named Defs, in any case, is parsed; for any other folder only the label is updated.
     ''' </summary>
-    Private Sub Insteled_Libs()
+    Private Sub Installed_Libs()
         Dim mcu_choosed As String
         If lv1Retained = True Then Exit Sub
         mcu_choosed = ""
@@ -357,7 +357,7 @@ Public Class Form1
 
         If imgcbo1.Items.Count > 0 Then
             ' Sorting must stay None while Load_lv1 adds rows, because it addresses each new row
-            ' by its insert index. Set_Lvw1ItemToSistem switches to Ascending afterwards.
+            ' by its insert index. Set_Lvw1ItemToSystem switches to Ascending afterwards.
             Me.lv1.Sorting = SortOrder.None
             Me.lv1.Items.Clear()
             ' Load_lv1 reads from file number 1, so the file must be opened on that number here
@@ -368,7 +368,7 @@ Public Class Form1
         End If
         Me.lmlk.Text = "from file: " & Me.tagIndex(Me.imgcbo1.SelectedIndex)
 
-        Me.Set_Lvw1ItemToSistem()
+        Me.Set_Lvw1ItemToSystem()
     End Sub
     '****************
     Private Sub add_Lib_User()
@@ -395,7 +395,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Works like Insteled_Libs, but turns on checkboxes in lv1 so entries can be picked for
+    ''' Works like Installed_Libs, but turns on checkboxes in lv1 so entries can be picked for
     ''' removal, and does not check the Defs folder name.
     ''' </summary>
     Private Sub Remove_LibEntry()
@@ -420,7 +420,7 @@ Public Class Form1
             FileClose(1)
         End If
 
-        Me.Set_Lvw1ItemToSistem()
+        Me.Set_Lvw1ItemToSystem()
     End Sub
 
     ''' <summary>
@@ -1170,7 +1170,7 @@ NoDelete:
         Me.lv2.Refresh()
         Me.lv3.Refresh()
 
-        Set_Lvw1ItemToSistem()
+        Set_Lvw1ItemToSystem()
 
     End Sub
     ''' <summary>
@@ -1351,7 +1351,7 @@ LeaveLoop:
     ''' <summary>
     ''' Paints system entries red, then turns sorting on. Callers add rows by index before this.
     ''' </summary>
-    Private Sub Set_Lvw1ItemToSistem()
+    Private Sub Set_Lvw1ItemToSystem()
         Dim Indx As Integer
         For Indx = 0 To lv1.Items.Count - 1
             If Me.lv1.Items(Indx).Tag = "system" Then
@@ -1412,10 +1412,10 @@ LeaveLoop:
                 Dim itm As ListViewItem
                 ' Refills the lists from the off-screen copies. lv2's ImageKey keeps each file's
                 ' source folder.
-                For Each itm In lvwDuny1.Items
+                For Each itm In lv2Copy.Items
                     Me.lv2.Items.Insert(itm.Index, itm.Name, itm.Text, itm.ImageKey)
                 Next
-                For Each itm In lvwDumy2.Items
+                For Each itm In lv3Copy.Items
                     Me.lv3.Items.Insert(itm.Index, itm.Name, itm.Text, "")
                 Next
                 lv2.Refresh()
@@ -1528,7 +1528,7 @@ LeaveLoop:
                         Me.lmlk.Text = lmlk.Text & "NONE"
                     End If
 
-                    Me.Insteled_Libs()
+                    Me.Installed_Libs()
                 Else
                     Me.lv1.Items.Clear()
                     .Items.Add("NONE")
@@ -1558,7 +1558,7 @@ LeaveLoop:
     Private Sub imgcbo1_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles imgcbo1.SelectedValueChanged
         ' Returns when nothing is selected, because Nothing compares equal to "".
         If Me.imgcbo1.SelectedItem = "" Then Exit Sub
-        If tbs1.SelectedIndex = 0 Then Me.Insteled_Libs()
+        If tbs1.SelectedIndex = 0 Then Me.Installed_Libs()
         If tbs1.SelectedIndex = 1 Then  ' abre userlib
             Me.add_Lib_User()
         End If
@@ -1727,8 +1727,8 @@ LeaveLoop:
             If Me.lv2.Items.Count = 0 Then
                 Me.lv2.Items.Clear()
                 Me.lv3.Items.Clear()
-                Me.lvwDumy2.Items.Clear()
-                Me.lvwDuny1.Items.Clear()
+                Me.lv3Copy.Items.Clear()
+                Me.lv2Copy.Items.Clear()
             End If
 
             Dim indx As Integer
@@ -1736,8 +1736,8 @@ LeaveLoop:
                 lanvato_obtained = My.Computer.FileSystem.GetName(myItems(indx))
                 Me.lv2.Items.Add(lanvato_obtained, Strings.Left(lanvato_obtained, Len(lanvato_obtained) - 8), Me.lanvato_Path_In)
                 Me.lv3.Items.Add(lanvato_obtained, "No Alias", "")
-                lvwDuny1.Items.Add(lanvato_obtained, Strings.Left(lanvato_obtained, Len(lanvato_obtained) - 8), Me.lanvato_Path_In)
-                lvwDumy2.Items.Add(lanvato_obtained, "No Alias", "")
+                lv2Copy.Items.Add(lanvato_obtained, Strings.Left(lanvato_obtained, Len(lanvato_obtained) - 8), Me.lanvato_Path_In)
+                lv3Copy.Items.Add(lanvato_obtained, "No Alias", "")
             Next
             Me.check_Chk2Enabled()
         End With
@@ -1774,8 +1774,8 @@ LeaveLoop:
     Private Sub sort_Lv1_Lv2()
         Me.lv1.Sorting = SortOrder.Ascending
         Me.lv2.Sorting = SortOrder.Ascending
-        Me.lvwDuny1.Sorting = SortOrder.Ascending
-        Me.lvwDumy2.Sorting = SortOrder.Ascending
+        Me.lv2Copy.Sorting = SortOrder.Ascending
+        Me.lv3Copy.Sorting = SortOrder.Ascending
     End Sub
 
     ''' <summary>
@@ -1827,7 +1827,7 @@ LeaveLoop:
 
     ''' <summary>
     ''' In the Installed tab the edit renames the alias in the .dat, with Tag carrying the file name
-    ''' to Check_LocalAlias. In the Add tab the new alias is also written to lvwDumy2 so it survives
+    ''' to Check_LocalAlias. In the Add tab the new alias is also written to lv3Copy so it survives
     ''' a tab switch. e.Label is Nothing when the edit is cancelled.
     ''' </summary>
     Private Sub lv3_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.LabelEditEventArgs) Handles lv3.AfterLabelEdit
@@ -1847,9 +1847,9 @@ LeaveLoop:
 
                 lv3.FocusedItem.Text = str
                 For indx As Integer = 0 To lv3.Items.Count - 1
-                    ' Indexes lvwDumy2 by lv3's count, so both must hold the same rows.
-                    If lvwDumy2.Items(indx).Name = lv3.FocusedItem.Name Then
-                        lvwDumy2.Items(indx).Text = str
+                    ' Indexes lv3Copy by lv3's count, so both must hold the same rows.
+                    If lv3Copy.Items(indx).Name = lv3.FocusedItem.Name Then
+                        lv3Copy.Items(indx).Text = str
                     End If
                 Next
             Else
@@ -2047,13 +2047,13 @@ LeaveLoop:
         Next
 
         ' Rebuilds the off-screen copies from what is left pending.
-        Me.lvwDuny1.Items.Clear()
+        Me.lv2Copy.Items.Clear()
         For Each itm As ListViewItem In Me.lv2.Items
-            lvwDuny1.Items.Insert(itm.Index, itm.Name, itm.Text, itm.ImageKey)
+            lv2Copy.Items.Insert(itm.Index, itm.Name, itm.Text, itm.ImageKey)
         Next
-        Me.lvwDumy2.Items.Clear()
+        Me.lv3Copy.Items.Clear()
         For Each itm As ListViewItem In Me.lv3.Items
-            lvwDumy2.Items.Insert(itm.Index, itm.Name, itm.Text, "")
+            lv3Copy.Items.Insert(itm.Index, itm.Name, itm.Text, "")
         Next
         Me.BtnAdd.Enabled = False
 
@@ -2090,8 +2090,8 @@ LeaveLoop:
         For Each itm As ListViewItem In Me.lv2.CheckedItems
             Me.lv3.Items.RemoveByKey(itm.Name)
             Me.lv2.Items.Remove(itm)
-            Me.lvwDuny1.Items.RemoveByKey(itm.Name)
-            Me.lvwDumy2.Items.RemoveByKey(itm.Name)
+            Me.lv2Copy.Items.RemoveByKey(itm.Name)
+            Me.lv3Copy.Items.RemoveByKey(itm.Name)
         Next
     End Sub
 
