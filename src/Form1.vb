@@ -82,7 +82,7 @@ Public Class Form1
     Private Sub OpenLvw1(ByVal dir_name As String)
         Dim indx As Integer
         Dim filesName As String
-        Dim mcu_ReG As String
+        Dim usedMcu As String
         Dim itm As String
         If Len(dir_name) = 0 Then Exit Sub
 
@@ -95,29 +95,29 @@ Public Class Form1
 
         Try
 
-            Dim x() As String = System.IO.Directory.GetFiles(dir_name, "*.mlk")
+            Dim mlkFiles() As String = System.IO.Directory.GetFiles(dir_name, "*.mlk")
             With Me.imgcbo1
-                For Each itm In x
+                For Each itm In mlkFiles
                     itm = My.Computer.FileSystem.GetName(itm)
                     .Items.Add("PIC" & Strings.Mid(itm, 2, Len(itm) - 5))
                     tagIndex.Add(itm)
                 Next
                 If imgcbo1.Items.Count > 0 Then
-                    mcu_ReG = GetReg("used_mcu")
+                    usedMcu = GetReg("used_mcu")
                     ' "none" is the default that createIniFile writes. On first run the first
                     ' device is selected and the routine returns without loading lv1 directly.
-                    If mcu_ReG = "none" Then
+                    If usedMcu = "none" Then
                         .SelectedIndex = 0
                         .Text = tagIndex(0)
                         Me.lmlk.Text = "from file: " & .Text
                         Exit Sub
                     End If
 
-                    If mcu_ReG <> "" Then
+                    If usedMcu <> "" Then
 
                         For indx = 0 To .Items.Count - 1
                             filesName = tagIndex(indx)
-                            If tagIndex(indx) = mcu_ReG Then
+                            If tagIndex(indx) = usedMcu Then
                                 .Focus()
                                 ' Setting SelectedIndex raises SelectedValueChanged, which reloads
                                 ' the lists for the current tab when the index actually changes.
@@ -145,7 +145,7 @@ Public Class Form1
                 End If
 
             End With
-            x = Nothing
+            mlkFiles = Nothing
             Me.imgcbo1.Focus()
         Catch
         End Try
@@ -330,9 +330,9 @@ Public Class Form1
     ''' folder named Defs, in any case, is parsed; for any other folder only the label is updated.
     ''' </summary>
     Private Sub Installed_Libs()
-        Dim mcu_choosed As String
+        Dim folderName As String
         If lv1Retained = True Then Exit Sub
-        mcu_choosed = ""
+        folderName = ""
         If Module1.Dir_opened = "" Then Exit Sub
 
         ' Skips the two-character family tags f0..f5 that load_userLib puts in tagIndex.
@@ -348,9 +348,9 @@ Public Class Form1
         ' Strips a trailing "\" so that GetName returns the last folder name; "C:\M\Defs\" gives
         ' "Defs".
         If Strings.Right(Module1.Dir_opened, 1) = "\" Then Module1.Dir_opened = Strings.Left(Module1.Dir_opened, Len(Module1.Dir_opened) - 1)
-        mcu_choosed = My.Computer.FileSystem.GetName(Module1.Dir_opened)
+        folderName = My.Computer.FileSystem.GetName(Module1.Dir_opened)
 
-        If Strings.UCase(mcu_choosed) <> "DEFS" Then
+        If Strings.UCase(folderName) <> "DEFS" Then
             Me.lmlk.Text = "from file: " & Me.tagIndex(imgcbo1.SelectedIndex)
             Exit Sub
         End If
@@ -376,14 +376,14 @@ Public Class Form1
         ' family text; "P16" picks "P16X.mlk". Each row's key is the file name and its text is the
         ' name without ".mlk". Add_LibUser_new opens the file by that key.
         Dim strFileSize As String
-        Dim x2() As String
+        Dim mlkFiles() As String
         Dim itm As String
         Try
-            x2 = System.IO.Directory.GetFiles(Module1.Dir_opened & "\", "*.mlk")
+            mlkFiles = System.IO.Directory.GetFiles(Module1.Dir_opened & "\", "*.mlk")
             With lv1
                 .CheckBoxes = True
                 .Items.Clear()
-                For Each itm In x2
+                For Each itm In mlkFiles
                     itm = My.Computer.FileSystem.GetName(itm)
                     If Strings.Left(itm, 3) = Strings.Trim(Me.imgcbo1.Text) Then
                         .Items.Add(itm, Strings.Left(itm, Len(itm) - 4), "")
@@ -434,9 +434,9 @@ Public Class Form1
         Dim pattern As String = "(\b(\w*))" 'Format of reg name ex: mclpath zip are in brackets []
         Dim indx As Integer = 0
         Dim Line_Read As String = ""
-        Dim rta As String = ""
+        Dim iniText As String = ""
 
-        ' The whole file is read into rta and closed before it is reopened for writing, so the
+        ' The whole file is read into iniText and closed before it is reopened for writing, so the
         ' read and the write never share file number 1.
         FileOpen(1, My.Application.Info.DirectoryPath & "\" & "lv.ini", OpenMode.Input)
         Do While Not EOF(1)
@@ -446,12 +446,12 @@ Public Class Form1
                 indx = InStr(Line_Read, "=")
                 Line_Read = Strings.Left(Line_Read, indx) & data
             End If
-            rta = rta & Line_Read & vbNewLine
+            iniText = iniText & Line_Read & vbNewLine
         Loop
         FileClose(1)
         FileOpen(1, My.Application.Info.DirectoryPath & "\" & "lv.ini", OpenMode.Output)
         Seek(1, 1)
-        Print(1, rta)
+        Print(1, iniText)
         FileClose(1)
 
     End Sub
@@ -463,7 +463,7 @@ Public Class Form1
     ''' always writes mclpath.
     ''' </summary>
     Private Function GetReg(ByVal reg As String) As String
-        Dim rtaVal As String = ""
+        Dim regValue As String = ""
         Dim Line_Read As String
         Dim indx As Integer
         Dim isRegStored As Boolean = False
@@ -476,7 +476,7 @@ Public Class Form1
             If Regex.Match(Line_Read, pattern).Value = reg Then
                 indx = 0
                 indx = InStr(Line_Read, "=")
-                rtaVal = Mid(Line_Read, indx + 1)
+                regValue = Mid(Line_Read, indx + 1)
                 isRegStored = True
                 Exit Do
             End If
@@ -487,7 +487,7 @@ Public Class Form1
             Module1.Dir_opened = Me.GetReg("mclpath")
         End If
 
-        Return rtaVal
+        Return regValue
     End Function
 
     ''' <summary>
@@ -497,7 +497,7 @@ Public Class Form1
     ''' cannot be removed.
     ''' </summary>
     Private Sub Load_lv1()
-        Dim i As String
+        Dim lineRead As String
         Dim ItemName As String
         Dim TagName As String
         Dim patternTag As String = "(\b(\w*))"
@@ -506,9 +506,9 @@ Public Class Form1
         Dim patternAlias As String = "(?<=<(\w+)>).*(?=<)"
         Dim indx As Integer = 0
         Do While Not EOF(1)
-            i = LineInput(1)
-            If Regex.Match(i, patternTag).Value = "ALIAS" Then
-                ItemName = Regex.Match(i, patternAlias).Value
+            lineRead = LineInput(1)
+            If Regex.Match(lineRead, patternTag).Value = "ALIAS" Then
+                ItemName = Regex.Match(lineRead, patternAlias).Value
                 lv1.Items.Add(ItemName & CStr(indx), ItemName, "")
                 lvw1Items(indx) = ItemName
                 ' lvw1Items grows one past the last alias, so it always ends with an empty slot.
@@ -517,10 +517,10 @@ Public Class Form1
                 ' Scans forward to the block's TYPE line. Every ALIAS must be followed by one, or
                 ' the read runs past the end of the file.
                 Do While TagName <> "TYPE"
-                    i = LineInput(1)
-                    TagName = Regex.Match(i, patternTag).Value
+                    lineRead = LineInput(1)
+                    TagName = Regex.Match(lineRead, patternTag).Value
                     If TagName = "TYPE" Then
-                        ItemName = Regex.Match(i, patternAlias).Value
+                        ItemName = Regex.Match(lineRead, patternAlias).Value
                         lv1.Items(indx).Tag = LCase(ItemName)
                     End If
                 Loop
@@ -539,15 +539,15 @@ Public Class Form1
         Dim lv1sel_Index() As Integer
         Dim lv2sel As Integer
         Dim lv2sel_Index() As Integer
-        Dim Ftmp1 As String
-        Dim Ftmp2 As String
+        Dim mlkFile As String
+        Dim lineRead As String
         Dim Lib_itemSelected As String
         Dim MCUSelecteName As String
-        Dim patternTag As String
-        Dim pattern_Lines As String
-        Dim fileNameTMP As String
-        Dim ContentToBeDeleted As String
-        Dim RenamedTo As String
+        Dim firstWord As String
+        Dim previousAlias As String
+        Dim mlkPath As String
+        Dim originalFile As String
+        Dim tempFile As String
         Dim x As Integer
         Dim y As Integer
         Dim i As Integer
@@ -590,21 +590,21 @@ Public Class Form1
             ' A UBound above 0 means lv1 rows were collected. Otherwise the combo index stands in
             ' and names the .mlk through tagIndex.
             If UBound(lv1sel_Index) > 0 Then
-                Ftmp1 = Module1.Dir_opened & "\" & lv1.Items(lv1sel_Index(x)).Name
+                mlkFile = Module1.Dir_opened & "\" & lv1.Items(lv1sel_Index(x)).Name
             Else
                 MCUSelecteName = Me.tagIndex(lv1sel_Index(0))
-                Ftmp1 = Module1.Dir_opened & "\" & Me.tagIndex(lv1sel_Index(0))
+                mlkFile = Module1.Dir_opened & "\" & Me.tagIndex(lv1sel_Index(0))
             End If
-            FileOpen(1, Ftmp1, OpenMode.Input)
+            FileOpen(1, mlkFile, OpenMode.Input)
             FileOpen(2, My.Application.Info.DirectoryPath & "\" & "mlktemp.tmp", OpenMode.Output)
 
             Do While Not EOF(1)
-                Ftmp2 = LineInput(1)
+                lineRead = LineInput(1)
                 i = 0
                 ' New LIB blocks are written before the line holding "</LIBRARIES>" is copied, so
                 ' they land inside the list.
-                i = InStr(1, Ftmp2, "</LIBRARIES>")
-                pattern_Lines = ""
+                i = InStr(1, lineRead, "</LIBRARIES>")
+                previousAlias = ""
                 Lib_itemSelected = ""
                 If i <> 0 Then
                     ' Runs over the collected entries only; the last slot is the empty spare.
@@ -612,25 +612,25 @@ Public Class Form1
 
                         Lib_itemSelected = Me.lv2.Items(lv2sel_Index(y)).Name
 
-                        ' pattern_Lines holds the name of the previous selected entry, so the
+                        ' previousAlias holds the name of the previous selected entry, so the
                         ' duplicate prompt fires when two consecutive entries share a name.
-                        If pattern_Lines <> Lib_itemSelected Then
+                        If previousAlias <> Lib_itemSelected Then
                             PrintLine(2, vbTab & vbTab & "<LIB>")
                             PrintLine(2, vbTab & vbTab & vbTab & "<ALIAS>" & Me.lv2.Items(lv2sel_Index(y)).Name & "</ALIAS>")
                             PrintLine(2, vbTab & vbTab & vbTab & "<" & "FILE" & ">" & Me.lv2.Items(lv2sel_Index(y)).Text & "</" & "FILE" & ">")
                             PrintLine(2, vbTab & vbTab & vbTab & "<TYPE>REGULAR</TYPE>")
                             PrintLine(2, vbTab & vbTab & "</LIB>")
                         Else
-                            Dim rta As Integer
+                            Dim answer As Integer
                             Dim renamedItem As String = ""
-                            rta = MsgBox("The Same ALIAS '" & Lib_itemSelected & _
+                            answer = MsgBox("The Same ALIAS '" & Lib_itemSelected & _
                                          "' was found. It  can't be duplicate." & vbCrLf & _
                                          "It will be removed now. However you can" & vbCrLf & _
                                          "modify it's name by choosing 'Yes'", _
                                          MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, _
                                          My.Application.Info.Title)
 
-                            If rta = MsgBoxResult.Yes Then
+                            If answer = MsgBoxResult.Yes Then
 TryAgain:
                                 ' Loops until a name other than "none" or empty is entered. Cancel
                                 ' returns "" and asks again.
@@ -647,54 +647,54 @@ TryAgain:
                                 End If
                             End If
                         End If
-                        pattern_Lines = Lib_itemSelected
+                        previousAlias = Lib_itemSelected
                     Next
 
                 End If
-                PrintLine(2, Ftmp2)
+                PrintLine(2, lineRead)
             Loop
             FileClose(1)
             FileClose(2)
 
-            Dim patternTag_Line As String = "(\b(\w*))"
+            Dim patternTag As String = "(\b(\w*))"
             ' Matches any line containing "<:>", that is, a data line of the .dat. Header lines
             ' are always copied.
             Dim pattern As String = "(<:>+)"
-            fileNameTMP = Ftmp1
+            mlkPath = mlkFile
             ' Dir returns the bare file name, and swapping its last three characters gives the
             ' .dat name; "P18X.mlk" becomes "P18X.dat".
-            Ftmp1 = Dir(Ftmp1, FileAttribute.Archive)
+            mlkFile = Dir(mlkFile, FileAttribute.Archive)
             For y = 0 To UBound(lv2sel_Index) - 1
-                FileOpen(1, Me.dat_filesRoot & Strings.Left(Ftmp1, Len(Ftmp1) - 3) & "dat", OpenMode.Input)
+                FileOpen(1, Me.dat_filesRoot & Strings.Left(mlkFile, Len(mlkFile) - 3) & "dat", OpenMode.Input)
                 FileOpen(2, My.Application.Info.DirectoryPath & "\" & "dat.tmp", OpenMode.Output)
                 Do While Not EOF(1)
-                    Ftmp2 = LineInput(1)
-                    Dim m As Match = Regex.Match(Ftmp2, pattern)
+                    lineRead = LineInput(1)
+                    Dim m As Match = Regex.Match(lineRead, pattern)
                     If m.Success Then
-                        patternTag = Regex.Match(Ftmp2, patternTag_Line).Value
+                        firstWord = Regex.Match(lineRead, patternTag).Value
                         ' A data line is dropped when its first run of word characters equals the
                         ' entry's file name, taken from lv2's text.
-                        If patternTag = lv2.Items(lv2sel_Index(y)).Text Then
+                        If firstWord = lv2.Items(lv2sel_Index(y)).Text Then
                             Continue Do
                         End If
                     End If
-                    PrintLine(2, Ftmp2)
+                    PrintLine(2, lineRead)
                 Loop
                 FileClose(1)
                 FileClose(2)
                 ' The original is deleted before the temp file takes its name, because Rename
                 ' fails onto an existing file.
-                ContentToBeDeleted = Me.dat_filesRoot & Strings.Left(Ftmp1, Len(Ftmp1) - 3) & "dat"
-                My.Computer.FileSystem.DeleteFile(ContentToBeDeleted)
-                RenamedTo = My.Application.Info.DirectoryPath & "\" & "dat.tmp"
-                Rename(RenamedTo, ContentToBeDeleted)
+                originalFile = Me.dat_filesRoot & Strings.Left(mlkFile, Len(mlkFile) - 3) & "dat"
+                My.Computer.FileSystem.DeleteFile(originalFile)
+                tempFile = My.Application.Info.DirectoryPath & "\" & "dat.tmp"
+                Rename(tempFile, originalFile)
             Next
             ' The same swap is done for the .mlk: delete it, then rename mlktemp.tmp onto its
             ' path.
-            ContentToBeDeleted = fileNameTMP
-            My.Computer.FileSystem.DeleteFile(ContentToBeDeleted)
-            RenamedTo = My.Application.Info.DirectoryPath & "\" & "mlktemp.tmp"
-            Rename(RenamedTo, ContentToBeDeleted)
+            originalFile = mlkPath
+            My.Computer.FileSystem.DeleteFile(originalFile)
+            tempFile = My.Application.Info.DirectoryPath & "\" & "mlktemp.tmp"
+            Rename(tempFile, originalFile)
         Next ' mculibrary.lanvato
 
         For Each ListIt As ListViewItem In Me.lv2.CheckedItems
@@ -798,9 +798,9 @@ TryAgain:
     Private Sub Remove_Lib(ByVal curr_Path As String)
         Dim Indx As Integer
         Dim libs2Remove As Byte
-        Dim Ftmp As String
-        Dim Ftmp2 As String
-        Dim tempFn As String
+        Dim lineRead As String
+        Dim matchText As String
+        Dim libFile As String
         Dim fList() As String
         Dim file_handle_outTmp As Byte
         Dim file_handle As Byte
@@ -842,8 +842,8 @@ TryAgain:
         patternTag = "(\b(\w*))"
         patternAlias = "(?<=<(\w+)>).*(?=<)"
         Dim fileData(5) As String
-        Dim output_Data As String = ""
-        Dim tempFileData As String = ""
+        Dim libType As String = ""
+        Dim libAlias As String = ""
 
         ' The lv1 positions were captured before the loop, and lv1 is reloaded only after it.
         ' ItemCheckedPosition therefore stays valid while the file is rewritten pass by pass.
@@ -855,31 +855,31 @@ TryAgain:
             FileOpen(file_handle, curr_Path & "\" & tagIndex(imgcbo1.SelectedIndex), OpenMode.Input)
 
             Do While Not EOF(file_handle)
-                Ftmp = LineInput(file_handle)
-                Ftmp2 = Regex.Match(Ftmp, patternTag).Value
+                lineRead = LineInput(file_handle)
+                matchText = Regex.Match(lineRead, patternTag).Value
                 ' The closing "</LIB>" also has "LIB" as its first word, so the block must be
                 ' consumed whole here, or its closer would start a new block.
-                If Ftmp2 = "LIB" Then
-                    fileData(0) = Ftmp
-                    Ftmp = LineInput(file_handle)
-                    fileData(1) = Ftmp
-                    Ftmp2 = Regex.Match(Ftmp, patternAlias).Value 'mclname
+                If matchText = "LIB" Then
+                    fileData(0) = lineRead
+                    lineRead = LineInput(file_handle)
+                    fileData(1) = lineRead
+                    matchText = Regex.Match(lineRead, patternAlias).Value 'mclname
 
                     ' Blocks whose alias equals the lv1 row text are left out of the temp file.
-                    If Ftmp2 = Me.lv1.Items(ItemCheckedPosition(Indx - 1)).Text Then
+                    If matchText = Me.lv1.Items(ItemCheckedPosition(Indx - 1)).Text Then
 
-                        tempFileData = Ftmp2
+                        libAlias = matchText
 
-                        Ftmp = LineInput(file_handle)
-                        fileData(2) = Ftmp
-                        tempFn = Regex.Match(Ftmp, patternAlias).Value
-                        Ftmp = LineInput(file_handle)
-                        fileData(3) = Ftmp
-                        output_Data = Regex.Match(Ftmp, patternAlias).Value
+                        lineRead = LineInput(file_handle)
+                        fileData(2) = lineRead
+                        libFile = Regex.Match(lineRead, patternAlias).Value
+                        lineRead = LineInput(file_handle)
+                        fileData(3) = lineRead
+                        libType = Regex.Match(lineRead, patternAlias).Value
                         ' make a copy of removed Item and Put in Lv3 with InstalledLib, OldName, None
-                        If UCase(output_Data) = "SYSTEM" Then
+                        If UCase(libType) = "SYSTEM" Then
                             ' if found a system lib
-                            MsgBox("The lib '" & tempFileData & "' is a system lib" & vbCrLf & _
+                            MsgBox("The lib '" & libAlias & "' is a system lib" & vbCrLf & _
                                    "and won't be removed.", 64, My.Application.Info.Title & " V " & _
                                     CStr(My.Application.Info.Version.Major) & "." & _
                                     CStr(My.Application.Info.Version.Minor))
@@ -888,36 +888,36 @@ TryAgain:
 
                         ' The lv3 row has the file as key and the alias as text; the lv2 row is
                         ' the reverse. get_NoselectedLANVATO builds the same layout from the .dat.
-                        lv3.Items.Add(tempFn, tempFileData, "")
+                        lv3.Items.Add(libFile, libAlias, "")
 
                         If Err.Number = 0 Then
-                            lv2.Items.Add(tempFileData, tempFn, "")
-                            PrintLine(1, "<:>" & tempFn & "</:><:>" & tempFileData & "</:><:>None</:><:>NotInUse</:>")
+                            lv2.Items.Add(libAlias, libFile, "")
+                            PrintLine(1, "<:>" & libFile & "</:><:>" & libAlias & "</:><:>None</:><:>NotInUse</:>")
                         End If
 
                         ' Reads past the closing "</LIB>" so that the whole block is left out of
                         ' the temp file.
-                        Ftmp = LineInput(file_handle)
+                        lineRead = LineInput(file_handle)
                         Continue Do
                     Else
-                        Ftmp = LineInput(file_handle)
+                        lineRead = LineInput(file_handle)
 
-                        fileData(2) = Ftmp
-                        Ftmp = LineInput(file_handle)
-                        fileData(3) = Ftmp
+                        fileData(2) = lineRead
+                        lineRead = LineInput(file_handle)
+                        fileData(3) = lineRead
                     End If
 
                     ' write in temp file, it will rename to original file 
 NoDelete:
-                    Ftmp = LineInput(file_handle)
-                    fileData(4) = Ftmp
+                    lineRead = LineInput(file_handle)
+                    fileData(4) = lineRead
                     PrintLine(file_handle_outTmp, fileData(0))
                     PrintLine(file_handle_outTmp, fileData(1))
                     PrintLine(file_handle_outTmp, fileData(2))
                     PrintLine(file_handle_outTmp, fileData(3))
                     PrintLine(file_handle_outTmp, fileData(4))
                 Else
-                    PrintLine(file_handle_outTmp, Ftmp)
+                    PrintLine(file_handle_outTmp, lineRead)
                 End If
             Loop
             FileClose(file_handle)
@@ -950,28 +950,28 @@ NoDelete:
     ''' Unchecks Mark All when any lv1 row is unchecked. With no rows, Mark All is left as it is.
     ''' </summary>
     Private Sub clear_chk1()
-        Dim AnyChecked As Boolean = True
+        Dim AllChecked As Boolean = True
         Dim indx As Integer
         ' buscar si todo los cbox[1], son marcados
         For indx = 0 To Me.lv1.Items.Count - 1
             If Me.lv1.Items(indx).Checked = False Then
-                AnyChecked = False
+                AllChecked = False
             End If
         Next
-        If AnyChecked = False Then Me.ChkRemoveAll.CheckState = CheckState.Unchecked
+        If AllChecked = False Then Me.ChkRemoveAll.CheckState = CheckState.Unchecked
     End Sub
 
     ''' <summary>
     ''' Writes to file number 1. "P18X.mlk" yields "PIC18X" in the header.
     ''' </summary>
     Private Sub file_header()
-        Dim filesName As String
+        Dim mcuName As String
 
-        filesName = Strings.Mid(tagIndex(imgcbo1.SelectedIndex), 2)
-        filesName = "PIC" & Strings.Left(filesName, Len(filesName) - 4)
+        mcuName = Strings.Mid(tagIndex(imgcbo1.SelectedIndex), 2)
+        mcuName = "PIC" & Strings.Left(mcuName, Len(mcuName) - 4)
 
         PrintLine(1, "//*****************************************************************")
-        PrintLine(1, "//" & vbTab & "data file for MCU: " & filesName)
+        PrintLine(1, "//" & vbTab & "data file for MCU: " & mcuName)
         PrintLine(1, "//" & vbTab & "Date: " & VB6.Format(Now, "dddd, mmmm dd, yyyy"))
         PrintLine(1, "//" & vbTab & "Time: " & VB6.Format(Now, "hh:mm:ss"))
         PrintLine(1, "//" & vbTab & "Please don't remove or change any data in this file.")
@@ -986,7 +986,7 @@ NoDelete:
     ''' </summary>
     Private Sub get_NoselectedLANVATO()
         Dim file_exists As Boolean
-        Dim filesName As String
+        Dim lineRead As String
 
         Try
             ' A bad index or a tag shorter than four characters throws here, and file_exists then
@@ -1000,7 +1000,7 @@ NoDelete:
         Dim EndIndx As Byte
         Dim indx As Byte
         Dim FilePathOut As String
-        Dim no_sel_lib(4) As String
+        Dim datFields(4) As String
         Me.lv2.Items.Clear()
         Me.lv3.Items.Clear()
         If file_exists = False Then
@@ -1010,7 +1010,7 @@ NoDelete:
 
         FileOpen(1, dat_filesRoot & Strings.Left(tagIndex(imgcbo1.SelectedIndex), Len(Me.tagIndex(Me.imgcbo1.SelectedIndex)) - 4) & ".dat", OpenMode.Input)
         Do While Not EOF(1)
-            filesName = LineInput(1)
+            lineRead = LineInput(1)
             begIndx = 0
             EndIndx = 0
             ' Each data line must start with "<:>" and hold four fields back to back. For
@@ -1018,51 +1018,51 @@ NoDelete:
             ' characters "a.lanvato". The two Mid cuts then advance 3 and 9 characters, landing right
             ' after "</:>". That works only because each field opens at position 1 of the
             ' remaining text. Byte positions limit each closing tag to character 255.
-            begIndx = InStr(1, filesName, "<:>")
+            begIndx = InStr(1, lineRead, "<:>")
             If begIndx <> 0 Then
-                EndIndx = InStr(CInt(begIndx), filesName, "</:>")
-                no_sel_lib(0) = Mid(filesName, begIndx + 3)
-                no_sel_lib(0) = Strings.Left(no_sel_lib(0), EndIndx - (begIndx + 3))
-                filesName = Mid(filesName, begIndx + 3)
-                filesName = Mid(filesName, EndIndx + 1)
+                EndIndx = InStr(CInt(begIndx), lineRead, "</:>")
+                datFields(0) = Mid(lineRead, begIndx + 3)
+                datFields(0) = Strings.Left(datFields(0), EndIndx - (begIndx + 3))
+                lineRead = Mid(lineRead, begIndx + 3)
+                lineRead = Mid(lineRead, EndIndx + 1)
 
                 begIndx = 0
                 EndIndx = 0
-                begIndx = InStr(1, filesName, "<:>")
-                EndIndx = InStr(CInt(begIndx), filesName, "</:>")
-                no_sel_lib(1) = Mid(filesName, begIndx + 3)
-                no_sel_lib(1) = Strings.Left(no_sel_lib(1), EndIndx - (begIndx + 3))
-                filesName = Mid(filesName, begIndx + 3)
-                filesName = Mid(filesName, EndIndx + 1)
+                begIndx = InStr(1, lineRead, "<:>")
+                EndIndx = InStr(CInt(begIndx), lineRead, "</:>")
+                datFields(1) = Mid(lineRead, begIndx + 3)
+                datFields(1) = Strings.Left(datFields(1), EndIndx - (begIndx + 3))
+                lineRead = Mid(lineRead, begIndx + 3)
+                lineRead = Mid(lineRead, EndIndx + 1)
 
                 begIndx = 0
                 EndIndx = 0
-                begIndx = InStr(1, filesName, "<:>")
-                EndIndx = InStr(CInt(begIndx), filesName, "</:>")
-                no_sel_lib(2) = Mid(filesName, begIndx + 3)
-                no_sel_lib(2) = Strings.Left(no_sel_lib(2), EndIndx - (begIndx + 3))
-                filesName = Mid(filesName, begIndx + 3)
-                filesName = Mid(filesName, EndIndx + 1)
+                begIndx = InStr(1, lineRead, "<:>")
+                EndIndx = InStr(CInt(begIndx), lineRead, "</:>")
+                datFields(2) = Mid(lineRead, begIndx + 3)
+                datFields(2) = Strings.Left(datFields(2), EndIndx - (begIndx + 3))
+                lineRead = Mid(lineRead, begIndx + 3)
+                lineRead = Mid(lineRead, EndIndx + 1)
 
                 begIndx = 0
                 EndIndx = 0
-                begIndx = InStr(1, filesName, "<:>")
-                EndIndx = InStr(CInt(begIndx), filesName, "</:>")
-                no_sel_lib(3) = Mid(filesName, begIndx + 3)
-                no_sel_lib(3) = Strings.Left(no_sel_lib(3), EndIndx - (begIndx + 3))
+                begIndx = InStr(1, lineRead, "<:>")
+                EndIndx = InStr(CInt(begIndx), lineRead, "</:>")
+                datFields(3) = Mid(lineRead, begIndx + 3)
+                datFields(3) = Strings.Left(datFields(3), EndIndx - (begIndx + 3))
 
-                filesName = Mid(filesName, begIndx + 3)
-                filesName = Mid(filesName, EndIndx + 1)
+                lineRead = Mid(lineRead, begIndx + 3)
+                lineRead = Mid(lineRead, EndIndx + 1)
 
                 ' lv2 gets the alias (field 1) as key and the file (field 0) as text; lv3 is the
                 ' reverse. This matches the rows that Remove_Lib adds.
-                Me.lv2.Items.Insert(Me.lv2.Items.Count, no_sel_lib(1), no_sel_lib(0), "")
+                Me.lv2.Items.Insert(Me.lv2.Items.Count, datFields(1), datFields(0), "")
 
                 ' ITEM(I).TEXT -> ITEM(I).SUBITEMS(1).TEXT , name Subitem text
                 ' Item(i).Name,item(i).subitems(1).name = nombre del sub item
                 ' sconvierte a item si llena subitems text, name, tagindex, forecolor, fontstyle
                 ' si no convierte a subitem
-                Me.lv3.Items.Insert(Me.lv3.Items.Count, no_sel_lib(0), no_sel_lib(1), "")
+                Me.lv3.Items.Insert(Me.lv3.Items.Count, datFields(0), datFields(1), "")
             End If
         Loop
         FileClose(1)
@@ -1180,7 +1180,7 @@ NoDelete:
     Private Sub Check_LocalAlias()
         Dim Indx_lvw1 As Integer
         Dim Indx_lvw2 As Integer
-        Dim FILE_OPENED As String = ""
+        Dim datFile As String = ""
         Dim lineInFile As String
         Dim indx_InLine As Integer
         Dim current_DataSelection As String
@@ -1204,10 +1204,10 @@ NoDelete:
 
 
         ' The .dat name comes from the combo text: "PIC18X" gives "P" & "18X" = "P18X.dat".
-        FILE_OPENED = My.Application.Info.DirectoryPath & "\dat_lanvato\P" & Strings.Right(imgcbo1.Text, imgcbo1.Text.Length - 3) & ".dat"
+        datFile = My.Application.Info.DirectoryPath & "\dat_lanvato\P" & Strings.Right(imgcbo1.Text, imgcbo1.Text.Length - 3) & ".dat"
 
         FileOpen(2, My.Application.Info.DirectoryPath & "\dat_lanvato\temp.tmp", OpenMode.Output)
-        FileOpen(1, FILE_OPENED, OpenMode.Input)
+        FileOpen(1, datFile, OpenMode.Input)
 
 
         ' Prefixing "<:>" makes the search hit the start of a field rather than text inside
@@ -1241,7 +1241,7 @@ NoDelete:
         FileClose(1)
         FileClose(2)
         ' renombrar default. por el nuevo temporal
-        Kill(FILE_OPENED)
+        Kill(datFile)
         ' The old file was killed just above, because Rename will not replace an existing file.
         Rename(My.Application.Info.DirectoryPath & "\dat_lanvato\temp.tmp", My.Application.Info.DirectoryPath & "\dat_lanvato\P" & Strings.Right(imgcbo1.Text, imgcbo1.Text.Length - 3) & ".dat")
 
@@ -1256,41 +1256,41 @@ NoDelete:
     ''' </summary>
     Private Sub Check_IfAliasExists()
         Dim repeatedNameIndx As Integer
-        Dim brembe As Byte
+        Dim begIndx As Byte
         Dim EndIndx As Byte
         Dim indx As Integer
-        Dim stdr As Integer
+        Dim Indx_lvw1 As Integer
         Dim Indx_lvw2 As Integer
         Dim Libs_on_Mcu As String
 
         ' Drops the last five characters, the "\Defs" of "C:\M\Defs"; the path below adds "\Defs\"
         ' back.
-        Dim file_opened As String = Strings.Left(Module1.Dir_opened, Len(Module1.Dir_opened) - 5)
-        For stdr = 0 To lv1.Items.Count - 1
-            If lv1.Items(stdr).Checked Then
-                Libs_on_Mcu = lv1.Items(stdr).Name
-                FileOpen(1, file_opened & "\Defs\" & lv1.Items(stdr).Name, OpenMode.Input)
+        Dim defsParent As String = Strings.Left(Module1.Dir_opened, Len(Module1.Dir_opened) - 5)
+        For Indx_lvw1 = 0 To lv1.Items.Count - 1
+            If lv1.Items(Indx_lvw1).Checked Then
+                Libs_on_Mcu = lv1.Items(Indx_lvw1).Name
+                FileOpen(1, defsParent & "\Defs\" & lv1.Items(Indx_lvw1).Name, OpenMode.Input)
                 indx = 1
                 Do While Not EOF(1)
                     Libs_on_Mcu = LineInput(1)
-                    brembe = 0
+                    begIndx = 0
                     EndIndx = 0
-                    brembe = InStr(1, Libs_on_Mcu, "<ALIAS>")
-                    EndIndx = InStr(CInt(brembe) + 1, Libs_on_Mcu, "</ALIAS")
-                    If brembe > 0 And EndIndx > 0 Then
-                        Libs_on_Mcu = Mid(Libs_on_Mcu, brembe + 7)
-                        Libs_on_Mcu = Strings.Left(Libs_on_Mcu, EndIndx - (brembe + 7))
+                    begIndx = InStr(1, Libs_on_Mcu, "<ALIAS>")
+                    EndIndx = InStr(CInt(begIndx) + 1, Libs_on_Mcu, "</ALIAS")
+                    If begIndx > 0 And EndIndx > 0 Then
+                        Libs_on_Mcu = Mid(Libs_on_Mcu, begIndx + 7)
+                        Libs_on_Mcu = Strings.Left(Libs_on_Mcu, EndIndx - (begIndx + 7))
                         For Indx_lvw2 = 0 To Me.lv2.Items.Count - 1
                             If Me.lv2.Items(Indx_lvw2).Checked Then
                                 For repeatedNameIndx = 0 To Me.lv3.Items.Count - 1
                                     If Me.lv3.Items(repeatedNameIndx).Name = Me.lv2.Items(Indx_lvw2).Name Then
                                         If Strings.UCase(Libs_on_Mcu) = Strings.UCase(Me.lv3.Items(repeatedNameIndx).Text) Then
-                                            MsgBox("The Alias '" & Libs_on_Mcu & "' in the file " & Me.lv1.Items(stdr).Name & " allready exists and won't be duplicated.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                                            MsgBox("The Alias '" & Libs_on_Mcu & "' in the file " & Me.lv1.Items(Indx_lvw1).Name & " allready exists and won't be duplicated.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
                                             ' File 1 is closed before the uncheck, because
                                             ' unchecking raises lv1_ItemChecked, which runs this
                                             ' routine again and opens file number 1.
                                             FileClose(1)
-                                            lv1.Items(stdr).Checked = False
+                                            lv1.Items(Indx_lvw1).Checked = False
                                             GoTo LeaveLoop
                                         End If
                                     End If
@@ -1576,11 +1576,11 @@ LeaveLoop:
 
     Private Sub lv1_ItemChecked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lv1.ItemChecked
         'checa la activacion del menu remover si es que exite
-        Dim numChk1Enabled As Byte
+        Dim checkedCount As Byte
         Dim indx As Integer
         If lv1Retained Then Exit Sub
         For indx = 0 To Me.lv1.Items.Count - 1
-            If Me.lv1.Items(indx).Checked Then numChk1Enabled = numChk1Enabled + 1
+            If Me.lv1.Items(indx).Checked Then checkedCount = checkedCount + 1
         Next
 
         Select Case Me.tbs1.SelectedIndex
@@ -1589,7 +1589,7 @@ LeaveLoop:
                 ' clashes.
                 Check_IfAliasExists()
             Case 2
-                If numChk1Enabled > 0 Then
+                If checkedCount > 0 Then
                     BtnRemove.Enabled = True
                 Else
                     BtnRemove.Enabled = False
@@ -1602,17 +1602,17 @@ LeaveLoop:
     Private Sub lv2_ItemChecked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lv2.ItemChecked
         ' comprueba el estado del btn2.add
         Dim Indx As Integer
-        Dim Chk2Status As Byte
+        Dim checkedCount As Byte
 
         For Indx = 0 To Me.lv2.Items.Count - 1
             If Me.lv2.Items(Indx).Checked = True Then
-                Chk2Status = Chk2Status + 1
+                checkedCount = checkedCount + 1
             End If
         Next
 
         ' While Remove is enabled, the Add button state is left alone.
         If Not Me.BtnRemove.Enabled Then
-            If Chk2Status > 0 Then
+            If checkedCount > 0 Then
                 BtnAdd.Enabled = True
             Else
                 BtnAdd.Enabled = False
@@ -1831,41 +1831,41 @@ LeaveLoop:
     ''' a tab switch. e.Label is Nothing when the edit is cancelled.
     ''' </summary>
     Private Sub lv3_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.LabelEditEventArgs) Handles lv3.AfterLabelEdit
-        Dim str2 As Boolean = e.CancelEdit
-        Dim str As String = e.Label
+        Dim cancelEdit As Boolean = e.CancelEdit
+        Dim newLabel As String = e.Label
         Dim iEdit As Integer = lv3.FocusedItem.Index
         If tbs1.SelectedIndex = 0 Then
             ' si seleciono opcion 0 de tab hay un proceso
             Me.old_LibName = lv3.FocusedItem.Text
             lv3.FocusedItem.Tag = lv3.FocusedItem.Name
-            Me.new_LibName = str
+            Me.new_LibName = newLabel
             Me.Check_LocalAlias()
         End If
 
         If tbs1.SelectedIndex = 1 Then
-            If Not str = "" Then
+            If Not newLabel = "" Then
 
-                lv3.FocusedItem.Text = str
+                lv3.FocusedItem.Text = newLabel
                 For indx As Integer = 0 To lv3.Items.Count - 1
                     ' Indexes lv3Copy by lv3's count, so both must hold the same rows.
                     If lv3Copy.Items(indx).Name = lv3.FocusedItem.Name Then
-                        lv3Copy.Items(indx).Text = str
+                        lv3Copy.Items(indx).Text = newLabel
                     End If
                 Next
             Else
-                str2 = True
+                cancelEdit = True
             End If
         End If
 
         If tbs1.SelectedIndex = 1 Then
-            If str = "" Then
+            If newLabel = "" Then
                 'if leaved blank restore as before
-                str = lv3.Items(iEdit).Text
-                str2 = True
+                newLabel = lv3.Items(iEdit).Text
+                cancelEdit = True
 
             End If
         End If
-        e.CancelEdit = str2
+        e.CancelEdit = cancelEdit
 
     End Sub
 
@@ -1926,10 +1926,10 @@ LeaveLoop:
         Dim x As Byte
         Dim y As Integer
         Dim i As Integer
-        Dim Ftmp As String
+        Dim mlkFile As String
         Dim Lib_itemSelected As String
         Dim lv2_sel_itemIndex As Integer
-        Dim curr_folder As String
+        Dim mlkPath As String
         Dim lineInFile As String
         Dim indx_InLine As Integer
 
@@ -1973,9 +1973,9 @@ LeaveLoop:
         Next
 
         For i = 0 To UBound(lv1sel_Index) - 1
-            Ftmp = Module1.Dir_opened & "\" & Me.lv1.Items(lv1sel_Index(i)).Name
+            mlkFile = Module1.Dir_opened & "\" & Me.lv1.Items(lv1sel_Index(i)).Name
 
-            FileOpen(1, Ftmp, OpenMode.Input)
+            FileOpen(1, mlkFile, OpenMode.Input)
             FileOpen(2, My.Application.Info.DirectoryPath & "\" & "mlktemp.tmp", OpenMode.Output)
             Do While Not EOF(1)
                 lineInFile = LineInput(1)
@@ -1997,14 +1997,14 @@ LeaveLoop:
             FileClose(1)
             FileClose(2)
             '  son dos archivos lanvato y dat
-            curr_folder = Ftmp
-            Ftmp = My.Computer.FileSystem.GetName(Ftmp)
+            mlkPath = mlkFile
+            mlkFile = My.Computer.FileSystem.GetName(mlkFile)
             ' The temp file is renamed to the .mlk name inside the application folder, the
             ' original is deleted, and the new file is moved into the Defs folder. No file of that
             ' name may already exist in the application folder.
-            My.Computer.FileSystem.RenameFile(My.Application.Info.DirectoryPath & "\" & "mlktemp.tmp", Ftmp)
-            My.Computer.FileSystem.DeleteFile(curr_folder)
-            My.Computer.FileSystem.MoveFile(My.Application.Info.DirectoryPath & "\" & Ftmp, Module1.Dir_opened & "\" & Ftmp)
+            My.Computer.FileSystem.RenameFile(My.Application.Info.DirectoryPath & "\" & "mlktemp.tmp", mlkFile)
+            My.Computer.FileSystem.DeleteFile(mlkPath)
+            My.Computer.FileSystem.MoveFile(My.Application.Info.DirectoryPath & "\" & mlkFile, Module1.Dir_opened & "\" & mlkFile)
         Next
         For i = 0 To UBound(lv2sel_Index) - 1
 
@@ -2025,11 +2025,11 @@ LeaveLoop:
                                                      Dir(srch_file, FileAttribute.Normal))
                     If Len(NewName) > 0 Then
                         If Not Dir(srch_file, FileAttribute.Normal) = Me.lv2.Items(lv2sel_Index(i)).ImageKey Then
-                            Dim Src As String = Me.lanvato_Path_out & NewName
+                            Dim renamedFile As String = Me.lanvato_Path_out & NewName
                             Try
-                                Rename(Me.lanvato_Path_out & Dir(srch_file, FileAttribute.Normal), Src)
-                            Catch exx As Exception
-                                MsgBox(exx.ToString)
+                                Rename(Me.lanvato_Path_out & Dir(srch_file, FileAttribute.Normal), renamedFile)
+                            Catch ex As Exception
+                                MsgBox(ex.ToString)
                             End Try
                         End If
                     End If
