@@ -11,8 +11,8 @@ Public Class Form1
 
 
     Dim ProgVer As String = " - Tool V-" & _
-       CStr(My.Application.Info.Version.Major) & "." & CStr(My.Application.Info.Version.Minor) & "." & _
-       CStr(My.Application.Info.Version.Revision)
+       My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & _
+       My.Application.Info.Version.Revision
 
 
     Dim file_opened, file_ext As String  '  file_opend = el archivo mlk abierto
@@ -81,7 +81,6 @@ Public Class Form1
     ''' </summary>
     Private Sub OpenLvw1(ByVal dir_name As String)
         Dim indx As Integer
-        Dim filesName As String
         Dim usedMcu As String
         Dim itm As String
         If Len(dir_name) = 0 Then Exit Sub
@@ -116,7 +115,6 @@ Public Class Form1
                     If usedMcu <> "" Then
 
                         For indx = 0 To .Items.Count - 1
-                            filesName = tagIndex(indx)
                             If tagIndex(indx) = usedMcu Then
                                 .Focus()
                                 ' Setting SelectedIndex raises SelectedValueChanged, which reloads
@@ -145,7 +143,6 @@ Public Class Form1
                 End If
 
             End With
-            mlkFiles = Nothing
             Me.imgcbo1.Focus()
         Catch
         End Try
@@ -332,7 +329,6 @@ Public Class Form1
     Private Sub Installed_Libs()
         Dim folderName As String
         If lv1Retained = True Then Exit Sub
-        folderName = ""
         If Module1.Dir_opened = "" Then Exit Sub
 
         ' Skips the two-character family tags f0..f5 that load_userLib puts in tagIndex.
@@ -375,7 +371,6 @@ Public Class Form1
         ' Lists in lv1 the .mlk files of the Defs folder whose first three characters equal the
         ' family text; "P16" picks "P16X.mlk". Each row's key is the file name and its text is the
         ' name without ".mlk". Add_LibUser_new opens the file by that key.
-        Dim strFileSize As String
         Dim mlkFiles() As String
         Dim itm As String
         Try
@@ -442,7 +437,6 @@ Public Class Form1
         Do While Not EOF(1)
             Line_Read = LineInput(1)
             If Regex.Match(Line_Read, pattern).Value = reg Then
-                indx = 0
                 indx = InStr(Line_Read, "=")
                 Line_Read = Strings.Left(Line_Read, indx) & data
             End If
@@ -468,13 +462,10 @@ Public Class Form1
         Dim indx As Integer
         Dim isRegStored As Boolean = False
         Dim pattern As String = "(\b(\w*))" 'Format of reg name ex: mclpath zip are in brackets []
-        indx = 0
-        Line_Read = ""
         FileOpen(1, My.Application.Info.DirectoryPath & "\" & "lv.ini", OpenMode.Input)
         Do While Not EOF(1)
             Line_Read = LineInput(1)
             If Regex.Match(Line_Read, pattern).Value = reg Then
-                indx = 0
                 indx = InStr(Line_Read, "=")
                 regValue = Mid(Line_Read, indx + 1)
                 isRegStored = True
@@ -509,7 +500,7 @@ Public Class Form1
             lineRead = LineInput(1)
             If Regex.Match(lineRead, patternTag).Value = "ALIAS" Then
                 ItemName = Regex.Match(lineRead, patternAlias).Value
-                lv1.Items.Add(ItemName & CStr(indx), ItemName, "")
+                lv1.Items.Add(ItemName & indx, ItemName, "")
                 lvw1Items(indx) = ItemName
                 ' lvw1Items grows one past the last alias, so it always ends with an empty slot.
                 ReDim Preserve lvw1Items(UBound(lvw1Items) + 1)
@@ -535,14 +526,11 @@ Public Class Form1
     ''' otherwise it is the file of the combo selection.
     ''' </summary>
     Private Sub Add_lib()
-        Dim lv1sel As Integer
         Dim lv1sel_Index() As Integer
-        Dim lv2sel As Integer
         Dim lv2sel_Index() As Integer
         Dim mlkFile As String
         Dim lineRead As String
         Dim Lib_itemSelected As String
-        Dim MCUSelecteName As String
         Dim firstWord As String
         Dim previousAlias As String
         Dim mlkPath As String
@@ -561,7 +549,7 @@ Public Class Form1
                 If lv1.Items(x).Checked Then
                     ' The index arrays grow one past the last entry, so their UBound is the number
                     ' of entries collected.
-                    lv1sel_Index(UBound(lv1sel_Index)) = CInt(x)
+                    lv1sel_Index(UBound(lv1sel_Index)) = x
                     ReDim Preserve lv1sel_Index(UBound(lv1sel_Index) + 1)
 
                 End If
@@ -569,14 +557,14 @@ Public Class Form1
         Else ' xqe solo debe selecccionar un archio temporal .tmp del directorio Defs
             For x = 0 To Me.imgcbo1.Items.Count - 1
                 If imgcbo1.SelectedIndex = x Then
-                    lv1sel_Index(UBound(lv1sel_Index)) = CInt(x)
+                    lv1sel_Index(UBound(lv1sel_Index)) = x
                 End If
             Next
         End If
         ' seleciona codigos dat_lanvato/PXX.dat
         For x = 0 To Me.lv2.Items.Count - 1
             If Me.lv2.Items(x).Checked Then
-                lv2sel_Index(UBound(lv2sel_Index)) = CInt(x)
+                lv2sel_Index(UBound(lv2sel_Index)) = x
                 ReDim Preserve lv2sel_Index(UBound(lv2sel_Index) + 1)
             End If
         Next
@@ -592,7 +580,6 @@ Public Class Form1
             If UBound(lv1sel_Index) > 0 Then
                 mlkFile = Module1.Dir_opened & "\" & lv1.Items(lv1sel_Index(x)).Name
             Else
-                MCUSelecteName = Me.tagIndex(lv1sel_Index(0))
                 mlkFile = Module1.Dir_opened & "\" & Me.tagIndex(lv1sel_Index(0))
             End If
             FileOpen(1, mlkFile, OpenMode.Input)
@@ -600,7 +587,6 @@ Public Class Form1
 
             Do While Not EOF(1)
                 lineRead = LineInput(1)
-                i = 0
                 ' New LIB blocks are written before the line holding "</LIBRARIES>" is copied, so
                 ' they land inside the list.
                 i = InStr(1, lineRead, "</LIBRARIES>")
@@ -617,7 +603,7 @@ Public Class Form1
                         If previousAlias <> Lib_itemSelected Then
                             PrintLine(2, vbTab & vbTab & "<LIB>")
                             PrintLine(2, vbTab & vbTab & vbTab & "<ALIAS>" & Me.lv2.Items(lv2sel_Index(y)).Name & "</ALIAS>")
-                            PrintLine(2, vbTab & vbTab & vbTab & "<" & "FILE" & ">" & Me.lv2.Items(lv2sel_Index(y)).Text & "</" & "FILE" & ">")
+                            PrintLine(2, vbTab & vbTab & vbTab & "<FILE>" & Me.lv2.Items(lv2sel_Index(y)).Text & "</FILE>")
                             PrintLine(2, vbTab & vbTab & vbTab & "<TYPE>REGULAR</TYPE>")
                             PrintLine(2, vbTab & vbTab & "</LIB>")
                         Else
@@ -641,7 +627,7 @@ TryAgain:
                                 Else
                                     PrintLine(2, vbTab & vbTab & "<LIB>")
                                     PrintLine(2, vbTab & vbTab & vbTab & "<ALIAS>" & renamedItem & "</ALIAS>")
-                                    PrintLine(2, vbTab & vbTab & vbTab & "<" & "FILE" & ">" & Me.lv2.Items(lv2sel_Index(y)).Text & "</" & "FILE" & ">")
+                                    PrintLine(2, vbTab & vbTab & vbTab & "<FILE>" & Me.lv2.Items(lv2sel_Index(y)).Text & "</FILE>")
                                     PrintLine(2, vbTab & vbTab & vbTab & "<TYPE>REGULAR</TYPE>")
                                     PrintLine(2, vbTab & vbTab & "</LIB>")
                                 End If
@@ -709,8 +695,6 @@ TryAgain:
             Me.refresh_Lvw1()
         End If
 
-        Exit Sub
-
     End Sub
 
     Public Sub mnnuhlp_contents_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
@@ -767,14 +751,13 @@ TryAgain:
     End Sub
 
     Private Sub load_userLib(ByVal userPath As String)
-        Dim mcu_ReG As String
         With Me.imgcbo1
             .Items.Clear()
             tagIndex.Clear()
             Dim i As Byte = 0
             Do
                 .Items.Insert(i, Me.pic_family(i))
-                tagIndex.Add("f" & CStr(i))
+                tagIndex.Add("f" & i)
                 i = i + 1
             Loop While i <= 5
             .Text = Strings.Left(GetReg("mcufamily"), 3)
@@ -801,10 +784,8 @@ TryAgain:
         Dim lineRead As String
         Dim matchText As String
         Dim libFile As String
-        Dim fList() As String
         Dim file_handle_outTmp As Byte
         Dim file_handle As Byte
-        Dim curr_pathTMP As String
         Dim patternTag As String
         Dim patternAlias As String
 
@@ -880,9 +861,9 @@ TryAgain:
                         If UCase(libType) = "SYSTEM" Then
                             ' if found a system lib
                             MsgBox("The lib '" & libAlias & "' is a system lib" & vbCrLf & _
-                                   "and won't be removed.", 64, My.Application.Info.Title & " V " & _
-                                    CStr(My.Application.Info.Version.Major) & "." & _
-                                    CStr(My.Application.Info.Version.Minor))
+                                   "and won't be removed.", MsgBoxStyle.Information, My.Application.Info.Title & " V " & _
+                                    My.Application.Info.Version.Major & "." & _
+                                    My.Application.Info.Version.Minor)
                             GoTo NoDelete
                         End If
 
@@ -998,8 +979,6 @@ NoDelete:
 
         Dim begIndx As Byte
         Dim EndIndx As Byte
-        Dim indx As Byte
-        Dim FilePathOut As String
         Dim datFields(4) As String
         Me.lv2.Items.Clear()
         Me.lv3.Items.Clear()
@@ -1011,8 +990,6 @@ NoDelete:
         FileOpen(1, dat_filesRoot & Strings.Left(tagIndex(imgcbo1.SelectedIndex), Len(Me.tagIndex(Me.imgcbo1.SelectedIndex)) - 4) & ".dat", OpenMode.Input)
         Do While Not EOF(1)
             lineRead = LineInput(1)
-            begIndx = 0
-            EndIndx = 0
             ' Each data line must start with "<:>" and hold four fields back to back. For
             ' "<:>a.lanvato</:>...", begIndx is 1 and EndIndx is 9, so the field is the 9 - 4 = 5
             ' characters "a.lanvato". The two Mid cuts then advance 3 and 9 characters, landing right
@@ -1020,34 +997,28 @@ NoDelete:
             ' remaining text. Byte positions limit each closing tag to character 255.
             begIndx = InStr(1, lineRead, "<:>")
             If begIndx <> 0 Then
-                EndIndx = InStr(CInt(begIndx), lineRead, "</:>")
+                EndIndx = InStr(begIndx, lineRead, "</:>")
                 datFields(0) = Mid(lineRead, begIndx + 3)
                 datFields(0) = Strings.Left(datFields(0), EndIndx - (begIndx + 3))
                 lineRead = Mid(lineRead, begIndx + 3)
                 lineRead = Mid(lineRead, EndIndx + 1)
 
-                begIndx = 0
-                EndIndx = 0
                 begIndx = InStr(1, lineRead, "<:>")
-                EndIndx = InStr(CInt(begIndx), lineRead, "</:>")
+                EndIndx = InStr(begIndx, lineRead, "</:>")
                 datFields(1) = Mid(lineRead, begIndx + 3)
                 datFields(1) = Strings.Left(datFields(1), EndIndx - (begIndx + 3))
                 lineRead = Mid(lineRead, begIndx + 3)
                 lineRead = Mid(lineRead, EndIndx + 1)
 
-                begIndx = 0
-                EndIndx = 0
                 begIndx = InStr(1, lineRead, "<:>")
-                EndIndx = InStr(CInt(begIndx), lineRead, "</:>")
+                EndIndx = InStr(begIndx, lineRead, "</:>")
                 datFields(2) = Mid(lineRead, begIndx + 3)
                 datFields(2) = Strings.Left(datFields(2), EndIndx - (begIndx + 3))
                 lineRead = Mid(lineRead, begIndx + 3)
                 lineRead = Mid(lineRead, EndIndx + 1)
 
-                begIndx = 0
-                EndIndx = 0
                 begIndx = InStr(1, lineRead, "<:>")
-                EndIndx = InStr(CInt(begIndx), lineRead, "</:>")
+                EndIndx = InStr(begIndx, lineRead, "</:>")
                 datFields(3) = Mid(lineRead, begIndx + 3)
                 datFields(3) = Strings.Left(datFields(3), EndIndx - (begIndx + 3))
 
@@ -1114,7 +1085,6 @@ NoDelete:
         Dim begIndx As Byte
         Dim endIndx As Byte
         Dim rowsCounter As Integer
-        Dim FilesName As String
         Dim FILE_OPENED As String
         ' The family tags f0..f5 have no .mlk behind them.
         If Strings.Left(tagIndex(imgcbo1.SelectedIndex), 1) = "f" Then Exit Sub
@@ -1135,8 +1105,6 @@ NoDelete:
             rowsCounter = 0
             Do While Not EOF(1)
                 fileRead = LineInput(1)
-                begIndx = 0
-                endIndx = 0
                 begIndx = InStr(1, fileRead, "<ALIAS>")
                 endIndx = InStr(begIndx + 1, fileRead, "</ALIAS")
                 If begIndx > 0 And endIndx > 0 Then
@@ -1178,14 +1146,11 @@ NoDelete:
     ''' lv3.FocusedItem.Tag holds the entry's file name.
     ''' </summary>
     Private Sub Check_LocalAlias()
-        Dim Indx_lvw1 As Integer
         Dim Indx_lvw2 As Integer
         Dim datFile As String = ""
         Dim lineInFile As String
         Dim indx_InLine As Integer
         Dim current_DataSelection As String
-        Dim pattern As String
-        Dim patternAlias As String
 
         ' Unchanged edits, and cancelled ones whose Label comes back empty, write nothing.
         If old_LibName = new_LibName Or new_LibName = "" Then
@@ -1199,9 +1164,6 @@ NoDelete:
                 Exit For
             End If
         Next
-        pattern = "(\b(\w*))"
-        patternAlias = "(?<=<(\w+)>).*(?=<)"
-
 
         ' The .dat name comes from the combo text: "PIC18X" gives "P" & "18X" = "P18X.dat".
         datFile = My.Application.Info.DirectoryPath & "\dat_lanvato\P" & Strings.Right(imgcbo1.Text, imgcbo1.Text.Length - 3) & ".dat"
@@ -1217,12 +1179,10 @@ NoDelete:
         Do While Not EOF(1)
             lineInFile = LineInput(1)
 
-            indx_InLine = 0
             ' busca si el name leido es igual al subitem 0 del lv2 
             current_DataSelection = Regex.Match(lineInFile, Me.lv3.FocusedItem.Tag).Value
 
             If current_DataSelection = Me.lv3.FocusedItem.Tag Then
-                indx_InLine = 0
                 indx_InLine = InStr(lineInFile, old_LibName, CompareMethod.Binary)
 
                 If indx_InLine Then
@@ -1258,7 +1218,6 @@ NoDelete:
         Dim repeatedNameIndx As Integer
         Dim begIndx As Byte
         Dim EndIndx As Byte
-        Dim indx As Integer
         Dim Indx_lvw1 As Integer
         Dim Indx_lvw2 As Integer
         Dim Libs_on_Mcu As String
@@ -1268,15 +1227,11 @@ NoDelete:
         Dim defsParent As String = Strings.Left(Module1.Dir_opened, Len(Module1.Dir_opened) - 5)
         For Indx_lvw1 = 0 To lv1.Items.Count - 1
             If lv1.Items(Indx_lvw1).Checked Then
-                Libs_on_Mcu = lv1.Items(Indx_lvw1).Name
                 FileOpen(1, defsParent & "\Defs\" & lv1.Items(Indx_lvw1).Name, OpenMode.Input)
-                indx = 1
                 Do While Not EOF(1)
                     Libs_on_Mcu = LineInput(1)
-                    begIndx = 0
-                    EndIndx = 0
                     begIndx = InStr(1, Libs_on_Mcu, "<ALIAS>")
-                    EndIndx = InStr(CInt(begIndx) + 1, Libs_on_Mcu, "</ALIAS")
+                    EndIndx = InStr(begIndx + 1, Libs_on_Mcu, "</ALIAS")
                     If begIndx > 0 And EndIndx > 0 Then
                         Libs_on_Mcu = Mid(Libs_on_Mcu, begIndx + 7)
                         Libs_on_Mcu = Strings.Left(Libs_on_Mcu, EndIndx - (begIndx + 7))
@@ -1918,20 +1873,15 @@ LeaveLoop:
     ''' Alias"; otherwise nothing is written.
     ''' </summary>
     Private Sub Add_LibUser_new()
-        Dim lv1sel As Integer
         Dim lv1sel_Index() As Integer = New Integer(0) {}
-        Dim lv2sel As Integer
         Dim lv2sel_Index() As Integer = New Integer(0) {}
         Dim lv2sel_Index_temp() As Integer = New Integer(0) {}
         Dim x As Byte
         Dim y As Integer
         Dim i As Integer
         Dim mlkFile As String
-        Dim Lib_itemSelected As String
-        Dim lv2_sel_itemIndex As Integer
         Dim mlkPath As String
         Dim lineInFile As String
-        Dim indx_InLine As Integer
 
         For Each itm As ListViewItem In lv1.CheckedItems
             lv1sel_Index(UBound(lv1sel_Index)) = itm.Index
@@ -1979,7 +1929,6 @@ LeaveLoop:
             FileOpen(2, My.Application.Info.DirectoryPath & "\" & "mlktemp.tmp", OpenMode.Output)
             Do While Not EOF(1)
                 lineInFile = LineInput(1)
-                x = 0
                 ' Blocks go in before "</LIBRARIES>" is copied. x is a Byte, so that tag must sit
                 ' within the first 255 characters of its line.
                 x = InStr(1, lineInFile, "</LIBRARIES>")
@@ -1987,7 +1936,7 @@ LeaveLoop:
                     For y = 0 To UBound(lv2sel_Index) - 1
                         PrintLine(2, vbTab & vbTab & "<LIB>")
                         PrintLine(2, vbTab & vbTab & vbTab & "<ALIAS>" & Me.lv3.Items(lv2sel_Index_temp(y)).Text & "</ALIAS>")
-                        PrintLine(2, vbTab & vbTab & vbTab & "<" & "FILE" & ">" & Me.lv2.Items(lv2sel_Index(y)).Text & "</" & "FILE" & ">")
+                        PrintLine(2, vbTab & vbTab & vbTab & "<FILE>" & Me.lv2.Items(lv2sel_Index(y)).Text & "</FILE>")
                         PrintLine(2, vbTab & vbTab & vbTab & "<TYPE>REGULAR</TYPE>")
                         PrintLine(2, vbTab & vbTab & "</LIB>")
                     Next
@@ -2036,8 +1985,7 @@ LeaveLoop:
 
                 End If
 
-                Dim srg As String = Me.lanvato_Path_out
-                Dim outp As Integer = FileCopyShell(srch_file, srg)
+                FileCopyShell(srch_file, Me.lanvato_Path_out)
             End If
         Next
 
@@ -2157,7 +2105,7 @@ LeaveLoop:
                 Case 1
 
                     Me.lv1.FocusedItem.ToolTipText = _
-                        "Select " & Mid(Me.lv1.FocusedItem.Text, 1) & _
+                        "Select " & Me.lv1.FocusedItem.Text & _
                         "'  to Add one or more lib entry."
                 Case 2
                     Me.lv1.FocusedItem.ToolTipText = "Select " & Me.lv1.FocusedItem.Text & _
