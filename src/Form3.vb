@@ -11,14 +11,13 @@ Partial Friend Class Form3
 		Dim Index As Short = Cmd_defOpen.GetIndex(eventSender)
 		Dim FName As String
         Dim dlgUni As OpenFileDialog
-        Dim BrowerDir As FolderBrowserDialog
+        Dim folderDialog As FolderBrowserDialog
         Select Case Index
             Case 0
                 dlgUni = New OpenFileDialog()
                 dlgUni.AutoUpgradeEnabled = True
                 dlgUni.Title = "File From"
                 dlgUni.Filter = "lanvato files|*.lanvato|" & "Dat Files|*.dat|" & "All Files|*.*"
-                dlgUni.AutoUpgradeEnabled = True
                 dlgUni.InitialDirectory = My.Computer.FileSystem.CurrentDirectory
                 dlgUni.ShowDialog()
                 FName = dlgUni.FileName
@@ -27,22 +26,20 @@ Partial Friend Class Form3
                 If Len(FName) = 0 Then Exit Sub
                 Text1.Text = FName
             Case 1
-                BrowerDir = New FolderBrowserDialog()
-                BrowerDir.Description = "To Folder"
-                BrowerDir.ShowNewFolderButton = False
-                BrowerDir.ShowDialog()
-                FName = BrowerDir.SelectedPath
-                BrowerDir.Dispose()
+                folderDialog = New FolderBrowserDialog()
+                folderDialog.Description = "To Folder"
+                folderDialog.ShowNewFolderButton = False
+                folderDialog.ShowDialog()
+                FName = folderDialog.SelectedPath
+                folderDialog.Dispose()
                 If Len(FName) = 0 Then Exit Sub
                 Text2.Text = FName
         End Select
 	End Sub
 	
     Private Sub Form3_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        Dim Cynmain As String
         With Me
-            Cynmain = My.Application.Info.Title & "  Copy File From To"
-            .Text = Cynmain
+            .Text = My.Application.Info.Title & "  Copy File From To"
             ' Heights are in twips. At 96 dpi one pixel is 15 twips, so 800 gives about 53 pixels
             ' and 330 gives 22.
             .Fme1.Height = VB6.TwipsToPixelsY(800)
