@@ -1961,22 +1961,22 @@ LeaveLoop:
             If Not Strings.UCase(lanvato_Path_In) = Strings.UCase(lanvato_Path_out) Then
 
                 ' ImageKey holds the source folder, so this is the full source path.
-                Dim srch_file As String = lv2.Items(lv2sel_Index(i)).ImageKey & lv2.Items(lv2sel_Index(i)).Name
-                Dim mod_file_exists As Boolean = My.Computer.FileSystem.FileExists(Me.lanvato_Path_out & lv2.Items(lv2sel_Index(i)).Name)
+                Dim sourceFile As String = lv2.Items(lv2sel_Index(i)).ImageKey & lv2.Items(lv2sel_Index(i)).Name
+                Dim targetExists As Boolean = My.Computer.FileSystem.FileExists(Me.lanvato_Path_out & lv2.Items(lv2sel_Index(i)).Name)
 
-                If mod_file_exists Then
+                If targetExists Then
                     ' The default answer is the bare file name. An empty answer, as from Cancel,
                     ' skips the rename.
                     Dim NewName As String = InputBox("The file '" & lv2.Items(lv2sel_Index(i)).Name & _
                                                      "' that you is trying" & vbCr & vbLf & _
                                                      "to copy already exists. To Rename enter a new name or click Cancel to overwrite an existing...", _
                                                      My.Application.Info.Title & " Rename file.", _
-                                                     Dir(srch_file, FileAttribute.Normal))
+                                                     Dir(sourceFile, FileAttribute.Normal))
                     If Len(NewName) > 0 Then
-                        If Not Dir(srch_file, FileAttribute.Normal) = Me.lv2.Items(lv2sel_Index(i)).ImageKey Then
+                        If Not Dir(sourceFile, FileAttribute.Normal) = Me.lv2.Items(lv2sel_Index(i)).ImageKey Then
                             Dim renamedFile As String = Me.lanvato_Path_out & NewName
                             Try
-                                Rename(Me.lanvato_Path_out & Dir(srch_file, FileAttribute.Normal), renamedFile)
+                                Rename(Me.lanvato_Path_out & Dir(sourceFile, FileAttribute.Normal), renamedFile)
                             Catch ex As Exception
                                 MsgBox(ex.ToString)
                             End Try
@@ -1985,7 +1985,7 @@ LeaveLoop:
 
                 End If
 
-                FileCopyShell(srch_file, Me.lanvato_Path_out)
+                FileCopyShell(sourceFile, Me.lanvato_Path_out)
             End If
         Next
 
